@@ -33,6 +33,7 @@ Public Class frmQuickAccess
     Private ShellClosed As Boolean = True
 
     Private Const BarHeight As Integer = 32
+    Private Const BarSliver As Integer = 2
     Private BarLength As Integer
     Private ItemLength As Integer = 140
 
@@ -236,6 +237,35 @@ Public Class frmQuickAccess
             Me.Height = BarVisibleRect.Height
 
             EnableGlassBlur()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The bar lies along the configured edge of the working area, BarHeight thick. Hidden, it is
+    ''' pushed off that edge but for BarSliver pixels that the pointer can still reach.
+    ''' </summary>
+    Private Sub RecomputeSize()
+        Dim area As Rectangle = Screen.GetWorkingArea(Me)
+        Select Case Options.Data.Position
+            Case cOptions.ePosition.Top
+                BarVisibleRect = New Rectangle(area.Left, area.Top, area.Width, BarHeight)
+                BarHiddenRect = New Rectangle(area.Left, area.Top - BarHeight + BarSliver, area.Width, BarHeight)
+            Case cOptions.ePosition.Bottom
+                BarVisibleRect = New Rectangle(area.Left, area.Bottom - BarHeight, area.Width, BarHeight)
+                BarHiddenRect = New Rectangle(area.Left, area.Bottom - BarSliver, area.Width, BarHeight)
+            Case cOptions.ePosition.Left
+                BarVisibleRect = New Rectangle(area.Left, area.Top, BarHeight, area.Height)
+                BarHiddenRect = New Rectangle(area.Left - BarHeight + BarSliver, area.Top, BarHeight, area.Height)
+            Case cOptions.ePosition.Right
+                BarVisibleRect = New Rectangle(area.Right - BarHeight, area.Top, BarHeight, area.Height)
+                BarHiddenRect = New Rectangle(area.Right - BarSliver, area.Top, BarHeight, area.Height)
+        End Select
+        If Options.Data.Position = cOptions.ePosition.Top Or Options.Data.Position = cOptions.ePosition.Bottom Then
+            BarLength = area.Width
+            tsMain.LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow
+        Else
+            BarLength = area.Height
+            tsMain.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
         End If
     End Sub
 
@@ -544,6 +574,31 @@ Public Class frmQuickAccess
     End Function
 
 #Region "Timer"
+    Private Sub timClose_Tick(sender As Object, e As EventArgs) Handles timClose.Tick
+        If SlideTo(BarHiddenRect.Location) Then timClose.Stop()
+    End Sub
+    Private Sub timOpen_Tick(sender As Object, e As EventArgs) Handles timOpen.Tick
+        ' Once open, TimAuto hides the bar again when the pointer has left it.
+        If SlideTo(BarVisibleRect.Location) Then
+            timOpen.Stop()
+            TimAuto.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Moves the bar OpeningSpeed pixels from BarLocation toward iTarget; True once it is there.
+    ''' </summary>
+    Private Function SlideTo(ByVal iTarget As Point) As Boolean
+        Dim iDistance As Single = Distance(BarLocation, iTarget)
+        If iDistance <= Options.Data.OpeningSpeed Then
+            BarLocation = iTarget
+        Else
+            BarLocation = New PointF(BarLocation.X + (iTarget.X - BarLocation.X) * Options.Data.OpeningSpeed / iDistance,
+                                     BarLocation.Y + (iTarget.Y - BarLocation.Y) * Options.Data.OpeningSpeed / iDistance)
+        End If
+        Me.Bounds = New Rectangle(Point.Round(BarLocation), BarVisibleRect.Size)
+        Return BarLocation = iTarget
+    End Function
     Private Sub TimAuto_Tick(sender As Object, e As EventArgs) Handles TimAuto.Tick
         ' Hiding requires that the cursor is outside, no shell menu is open and autohide is on.
         ' The timer stops itself when it hides the bar.
