@@ -398,7 +398,7 @@ Public Class frmQuickAccess
 
         ' ClickButton reads the path back from Tag; "$RB" stands for the recycle bin.
         nButton.Tag = iEntry.Path
-        nButton.Text = iEntry.Caption
+        nButton.Text = iCaption
         nButton.Percentage = iPercentage
         nButton.ToolTipText = iTooltip
 
