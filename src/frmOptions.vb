@@ -298,7 +298,7 @@ Public Class frmOptions
         End If
     End Sub
 
-    Private Sub lstEntries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstEntries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEntries.SelectedIndexChanged
         If Not lstEntries.SelectedIndex = -1 Then
             Dim ent As cBarEntry = lstEntries.SelectedObject
             If ent.IsSystemEntry Then

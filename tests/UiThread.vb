@@ -82,15 +82,46 @@ Public Module UiThread
     End Sub
 
     ''' <summary>
-    ''' A bar started as the program starts its main form.
+    ''' The bar started as the program starts its main form: the default instance, which the dialogs
+    ''' reach too. Closing it makes the next one new.
     ''' </summary>
     Public Function StartBar() As frmQuickAccess
         Return OnUi(Function()
-                        Dim iBar As New frmQuickAccess
+                        Dim iBar As frmQuickAccess = Global.QuickAccessBar.My.MyProject.Forms.frmQuickAccess
                         iBar.Show()
                         Return iBar
                     End Function)
     End Function
+
+    ''' <summary>
+    ''' The open window of type T, once it has opened.
+    ''' </summary>
+    Public Function WaitForForm(Of T As Form)() As T
+        Dim iForm As T = Nothing
+        Assert.True(WaitFor(Function()
+                                iForm = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                Return iForm IsNot Nothing AndAlso iForm.Visible
+                            End Function), GetType(T).Name & " did not open")
+        Return iForm
+    End Function
+
+    ''' <summary>
+    ''' The Options dialog, opened with the bar's Q button as a user opens it.
+    ''' </summary>
+    Public Function OpenOptions(ByVal iBar As frmQuickAccess) As frmOptions
+        PostUi(Sub() iBar.tsMain.Items(0).PerformClick())
+        Return WaitForForm(Of frmOptions)()
+    End Function
+
+    ''' <summary>
+    ''' Calls a protected handler such as OnClick or OnMouseDown, as the control's window passes the
+    ''' event on; a mouse event is the left button at iX.
+    ''' </summary>
+    Public Sub RaiseOn(ByVal iControl As Control, ByVal iHandler As String, Optional ByVal iX As Integer = 5)
+        Dim iMethod As MethodInfo = GetType(Control).GetMethod(iHandler, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim iArgs As EventArgs = If(iMethod.GetParameters()(0).ParameterType Is GetType(MouseEventArgs), New MouseEventArgs(MouseButtons.Left, 1, iX, 5, 0), EventArgs.Empty)
+        iMethod.Invoke(iControl, New Object() {iArgs})
+    End Sub
 
     ''' <summary>
     ''' A mouse button let go over a bar button, as ToolStrip passes it on.
