@@ -61,6 +61,8 @@ Public Class frmQuickAccess
 
     Public Sub SetTintingColor(ByVal iColor As Color)
         tsMain.BackColor = iColor
+        ' Mono does not repaint the strip for a new back colour by itself.
+        tsMain.Invalidate()
     End Sub
  
  
