@@ -15,6 +15,7 @@ Public Class cOptions
     Private vTintSaturation As Single = 0.6F
     Private vTintValue As Single = 0.8F
     Private vPosition As ePosition = ePosition.Top
+    Private vUpdateAddress As String = "https://www.updates.example/QAB/Version.php"
 
     ''' <summary>
     ''' XmlSerializer stores these values by name, as it does cBarEntry.eEntryType.
@@ -140,6 +141,18 @@ Public Class cOptions
         End Get
         Set(ByVal value As ePosition)
             vPosition = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Where the update check fetches the version file, "version#download-address".
+    ''' </summary>
+    Public Property UpdateAddress As String
+        Get
+            Return vUpdateAddress
+        End Get
+        Set(ByVal value As String)
+            vUpdateAddress = value
         End Set
     End Property
 End Class

@@ -645,7 +645,7 @@ Public Class frmQuickAccess
     Private Sub backUpdate_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles backUpdate.DoWork
         Dim iWC As New Net.WebClient
         Try
-            Dim iUpdater As String = iWC.DownloadString(New Uri("https://www.updates.example/QAB/Version.php"))
+            Dim iUpdater As String = iWC.DownloadString(New Uri(Options.Data.UpdateAddress))
             If iUpdater Is Nothing Then Exit Sub
             If iUpdater.Contains(".") And iUpdater.Contains("#") Then
                 ' The response is expected as "version#download". The split parts become the two
