@@ -25,7 +25,7 @@ Public Module UiThread
             iThread.IsBackground = True
             iThread.SetApartmentState(ApartmentState.STA)
             iThread.Start()
-            iReady.WaitOne()
+            If Not iReady.WaitOne(30000) Then Throw New Exception("The UI thread did not start")
         End If
         Return vInvoker
     End Function
@@ -104,6 +104,19 @@ Public Module UiThread
                             End Function), GetType(T).Name & " did not open")
         Return iForm
     End Function
+
+    ''' <summary>
+    ''' Answers No to the question box with caption iCaption once it has opened.
+    ''' </summary>
+    Public Sub AnswerNo(ByVal iCaption As String)
+        Dim iAsk As Form = Nothing
+        Assert.True(WaitFor(Function()
+                                iAsk = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = iCaption AndAlso f.Visible)
+                                Return iAsk IsNot Nothing
+                            End Function), iCaption & " was not asked")
+        OnUi(Sub() iAsk.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick())
+        Assert.True(WaitFor(Function() Not iAsk.Visible))
+    End Sub
 
     ''' <summary>
     ''' The Options dialog, opened with the bar's Q button as a user opens it.

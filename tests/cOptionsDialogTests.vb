@@ -255,13 +255,7 @@ Public Class cOptionsDialogTests
         Dim iDialog As frmOptions = OpenOnTwoFolders(iBar)
         Try
             PostUi(Sub() iDialog.tsbQuit.PerformClick())
-            Dim iAsk As Form = Nothing
-            Assert.True(WaitFor(Function()
-                                    iAsk = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Quit" AndAlso f.Visible)
-                                    Return iAsk IsNot Nothing
-                                End Function))
-            OnUi(Sub() iAsk.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick())
-            Assert.True(WaitFor(Function() Not iAsk.Visible))
+            AnswerNo("Quit")
             Assert.True(OnUi(Function() iDialog.Visible AndAlso iBar.Visible))
         Finally
             CloseAll(iDialog, iBar)

@@ -64,12 +64,7 @@ Public Class cUpdateTests
         Options.Data.FirstStartupDone = False
         Options.Save()
         PostUi(Sub() Global.QuickAccessBar.My.MyProject.Forms.frmQuickAccess.Show())
-        Dim iAsk As Form = Nothing
-        Assert.True(WaitFor(Function()
-                                iAsk = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Search for updates" AndAlso f.Visible)
-                                Return iAsk IsNot Nothing
-                            End Function))
-        OnUi(Sub() iAsk.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick())
+        AnswerNo("Search for updates")
         Dim iBar As frmQuickAccess = StartBar()
         OnUi(Sub() iBar.Close())
         Options.Data = New cOptions
