@@ -78,22 +78,23 @@ Namespace Interop
             abd.rc.top = area.Top
             abd.rc.right = area.Right
             abd.rc.bottom = area.Bottom
-            Select Case iEdge
-                Case AppBarDockStyle.Left : abd.rc.right = area.Left + iSize.Width
-                Case AppBarDockStyle.Right : abd.rc.left = area.Right - iSize.Width
-                Case AppBarDockStyle.Top : abd.rc.bottom = area.Top + iSize.Height
-                Case AppBarDockStyle.Bottom : abd.rc.top = area.Bottom - iSize.Height
-            End Select
+            KeepThickness(abd.rc, iEdge, iSize)
             SHAppBarMessage(ABM_QUERYPOS, abd)
-
             ' The shell may have moved the place; the bar keeps its thickness from that edge.
-            Select Case iEdge
-                Case AppBarDockStyle.Left : abd.rc.right = abd.rc.left + iSize.Width
-                Case AppBarDockStyle.Right : abd.rc.left = abd.rc.right - iSize.Width
-                Case AppBarDockStyle.Top : abd.rc.bottom = abd.rc.top + iSize.Height
-                Case AppBarDockStyle.Bottom : abd.rc.top = abd.rc.bottom - iSize.Height
-            End Select
+            KeepThickness(abd.rc, iEdge, iSize)
             SHAppBarMessage(ABM_SETPOS, abd)
+        End Sub
+
+        ''' <summary>
+        ''' Makes iRect as thick as iSize, measured from its iEdge side.
+        ''' </summary>
+        Private Shared Sub KeepThickness(ByRef iRect As RECT, ByVal iEdge As AppBarDockStyle, ByVal iSize As Size)
+            Select Case iEdge
+                Case AppBarDockStyle.Left : iRect.right = iRect.left + iSize.Width
+                Case AppBarDockStyle.Right : iRect.left = iRect.right - iSize.Width
+                Case AppBarDockStyle.Top : iRect.bottom = iRect.top + iSize.Height
+                Case AppBarDockStyle.Bottom : iRect.top = iRect.bottom - iSize.Height
+            End Select
         End Sub
 
         Public Sub UnregisterAppBar(ByVal iHandle As IntPtr)
