@@ -58,11 +58,13 @@ Public Class cGlasToolStripRenderer
                 Dim total As Integer = e.Item.Height
                 ' In vertical layouts the -90 degree rotation plus a shift by the item height
                 ' makes x run upward from the bottom, so the same rectangles grow bottom to top.
+                ' The rotation is composed inside the item's own transform, which is kept.
+                Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
                 If tstrip.LayoutStyle <> ToolStripLayoutStyle.HorizontalStackWithOverflow Then
                     len = CInt(e.Item.Height * perc)
                     total = e.Item.Width
-                    e.Graphics.RotateTransform(-90, Drawing2D.MatrixOrder.Append)
-                    e.Graphics.TranslateTransform(0, e.Item.Height, Drawing2D.MatrixOrder.Append)
+                    e.Graphics.TranslateTransform(0, e.Item.Height)
+                    e.Graphics.RotateTransform(-90)
                 End If
                 ' r1 is a 3-pixel fade-in, r3 the solid middle and r2 an 8-pixel fade-out, all
                 ' inset 2 pixels across. With len 50, r3 spans x 3 to 42 and r2 spans 42 to 50.
@@ -85,8 +87,8 @@ Public Class cGlasToolStripRenderer
                 e.Graphics.FillRectangle(beginGradient, r1)
                 Dim endGradient As LinearGradientBrush = New LinearGradientBrush(r2, cend, cbegin, LinearGradientMode.Horizontal)
                 e.Graphics.FillRectangle(endGradient, r2.X, r2.Y, r2.Width - 1, r2.Height)
-                ' Clears the rotation so it does not carry into later drawing on this Graphics.
-                e.Graphics.ResetTransform()
+                ' Restores the item's transform so the rotation does not carry into later drawing.
+                e.Graphics.Restore(state)
             End If
         End If
     End Sub
@@ -127,15 +129,16 @@ Public Class cGlasToolStripRenderer
         Dim bounds As RectangleF = myPath.GetBounds
         ' The plate reaches 10 pixels left, 7 above, 14 right and 9 below the text bounds.
         Dim newbounds As Rectangle = New Rectangle(CInt(bounds.X - 10), CInt(bounds.Y - 7), CInt(bounds.Width + 24), CInt(bounds.Height + 16))
-        ' The bounds were measured unrotated, so plate and text are rotated together here.
+        ' The bounds were measured unrotated, so plate and text are rotated together here,
+        ' inside the item's own transform, which is restored afterwards.
+        Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
         If e.TextDirection <> ToolStripTextDirection.Horizontal Then
-            e.Graphics.ResetTransform()
-            e.Graphics.RotateTransform(-90, Drawing2D.MatrixOrder.Append)
-            e.Graphics.TranslateTransform(0, e.Item.Height, Drawing2D.MatrixOrder.Append)
+            e.Graphics.TranslateTransform(0, e.Item.Height)
+            e.Graphics.RotateTransform(-90)
         End If
         e.Graphics.DrawImage(TextBG, newbounds)
         e.Graphics.FillPath(New SolidBrush(Color.Black), myPath)
-        e.Graphics.ResetTransform()
+        e.Graphics.Restore(state)
     End Sub
 
     ''' <summary>

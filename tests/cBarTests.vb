@@ -96,4 +96,31 @@ Public Class cBarTests
             OnUi(Sub() iBar.Close())
         End Try
     End Sub
+    <Fact>
+    Public Sub AtTheLeftEachCaptionPlateIsDrawnInItsOwnButton()
+        NewSettings(New cBarEntry("Docs", NewFolder(), True, False, cBarEntry.eEntryType.Folder),
+                    New cBarEntry("Pics", NewFolder(), True, False, cBarEntry.eEntryType.Folder))
+        Options.Data.Position = cOptions.ePosition.Left
+        Options.Save()
+        Dim iBar As frmQuickAccess = StartBar()
+        Try
+            OnUi(Sub()
+                     Dim iStrip As ToolStrip = iBar.tsMain
+                     Using iImage As New Bitmap(iStrip.Width, iStrip.Height)
+                         iStrip.DrawToBitmap(iImage, New Rectangle(Point.Empty, iStrip.Size))
+                         ' The white plate (textbg) lies inside the last entry's button.
+                         Dim iLast As Rectangle = iStrip.Items(iStrip.Items.Count - 1).Bounds
+                         Dim iWhite As Boolean = False
+                         For iY As Integer = iLast.Top To iLast.Bottom - 1
+                             For iX As Integer = iLast.Left To iLast.Right - 1
+                                 If iImage.GetPixel(iX, iY).ToArgb = Color.White.ToArgb Then iWhite = True
+                             Next
+                         Next
+                         Assert.True(iWhite)
+                     End Using
+                 End Sub)
+        Finally
+            OnUi(Sub() iBar.Close())
+        End Try
+    End Sub
 End Class
