@@ -23,6 +23,7 @@ Namespace Shell
             vMenu.Items.Add(iFile.FullName).Enabled = False
             vMenu.Items.Add(New ToolStripSeparator)
             vMenu.Items.Add("Open", Nothing, Sub() Process.Start(New ProcessStartInfo("explorer", "/e," & iFile.FullName) With {.UseShellExecute = False}))
+            iControl.Capture = False
             vMenu.Show(iControl, iPoint)
             Do While vMenu.Visible
                 Application.DoEvents()
