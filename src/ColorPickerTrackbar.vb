@@ -62,7 +62,9 @@ Public Class ColorPickerTrackbar
             If Math.Abs(iHue - vHue) < 3 Then
                 e.Graphics.FillRectangle(Brushes.Black, x, 0, 1, panHue.Height)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(getRGBFromHSV(iHue, 1, 1)), x, 0, 1, panHue.Height)
+                Using iBrush As New SolidBrush(getRGBFromHSV(iHue, 1, 1))
+                    e.Graphics.FillRectangle(iBrush, x, 0, 1, panHue.Height)
+                End Using
             End If
         Next x
     End Sub
@@ -76,7 +78,9 @@ Public Class ColorPickerTrackbar
             If Math.Abs(fSat - vSaturation) < 0.007 Then
                 e.Graphics.FillRectangle(Brushes.Black, x, 0, 1, panSat.Height)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(getRGBFromHSV(vHue, fSat, 1)), x, 0, 1, panSat.Height)
+                Using iBrush As New SolidBrush(getRGBFromHSV(vHue, fSat, 1))
+                    e.Graphics.FillRectangle(iBrush, x, 0, 1, panSat.Height)
+                End Using
             End If
         Next x
     End Sub
@@ -88,7 +92,9 @@ Public Class ColorPickerTrackbar
             If Math.Abs(fVal - vValue) < 0.007 Then
                 e.Graphics.FillRectangle(Brushes.Black, x, 0, 1, panVal.Height)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(getRGBFromHSV(vHue, vSaturation, fVal)), x, 0, 1, panVal.Height)
+                Using iBrush As New SolidBrush(getRGBFromHSV(vHue, vSaturation, fVal))
+                    e.Graphics.FillRectangle(iBrush, x, 0, 1, panVal.Height)
+                End Using
             End If
         Next x
     End Sub

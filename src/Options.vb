@@ -11,8 +11,12 @@ Public Class Options
         If IO.File.Exists(Path) Then
             Dim xml As New Xml.Serialization.XmlSerializer(GetType(cOptions))
             Dim reader As New IO.StreamReader(Path)
-            Data = xml.Deserialize(reader)
-            reader.Close()
+            Try
+                Data = xml.Deserialize(reader)
+            Finally
+                ' Closed even when the file cannot be read, so it is not left locked.
+                reader.Close()
+            End Try
             reader = Nothing
             xml = Nothing
         End If

@@ -82,11 +82,15 @@ Public Class cGlasToolStripRenderer
                 Else
                     cend = Color.FromArgb(128, 0, 200, 0)
                 End If
-                e.Graphics.FillRectangle(New SolidBrush(cend), r3)
+                Using iFill As New SolidBrush(cend)
+                    e.Graphics.FillRectangle(iFill, r3)
+                End Using
                 Dim beginGradient As LinearGradientBrush = New LinearGradientBrush(r1, cbegin, cend, LinearGradientMode.Horizontal)
                 e.Graphics.FillRectangle(beginGradient, r1)
+                beginGradient.Dispose()
                 Dim endGradient As LinearGradientBrush = New LinearGradientBrush(r2, cend, cbegin, LinearGradientMode.Horizontal)
                 e.Graphics.FillRectangle(endGradient, r2.X, r2.Y, r2.Width - 1, r2.Height)
+                endGradient.Dispose()
                 ' Restores the item's transform so the rotation does not carry into later drawing.
                 e.Graphics.Restore(state)
             End If
@@ -137,8 +141,10 @@ Public Class cGlasToolStripRenderer
             e.Graphics.RotateTransform(-90)
         End If
         e.Graphics.DrawImage(TextBG, newbounds)
-        e.Graphics.FillPath(New SolidBrush(Color.Black), myPath)
+        e.Graphics.FillPath(Brushes.Black, myPath)
         e.Graphics.Restore(state)
+        myPath.Dispose()
+        th.Dispose()
     End Sub
 
     ''' <summary>
@@ -166,21 +172,25 @@ Public Class cGlasToolStripRenderer
         If UseTinting Then
             ' Tints the whole area with the back colour at alpha 100, then adds alpha-50 strips
             ' along the edges.
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(100, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds)
+            Dim iTint As New SolidBrush(Color.FromArgb(100, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B)))
+            Dim iEdge As New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B)))
+            e.Graphics.FillRectangle(iTint, e.AffectedBounds)
             ' Horizontal bars get strips at bottom and top, vertical bars at right and left.
             ' Overlapping strips darken the outermost row.
             If e.ToolStrip.LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.X, e.AffectedBounds.Bottom - 2, e.AffectedBounds.Width, 2)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.X, e.AffectedBounds.Bottom - 1, e.AffectedBounds.Width, 1)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.X, e.AffectedBounds.Top, e.AffectedBounds.Width, 1)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.X, e.AffectedBounds.Top, e.AffectedBounds.Width, 1)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.X, e.AffectedBounds.Bottom - 2, e.AffectedBounds.Width, 2)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.X, e.AffectedBounds.Bottom - 1, e.AffectedBounds.Width, 1)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.X, e.AffectedBounds.Top, e.AffectedBounds.Width, 1)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.X, e.AffectedBounds.Top, e.AffectedBounds.Width, 1)
             Else
 
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.Right - 2, e.AffectedBounds.Y, 2, e.AffectedBounds.Height)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.Right - 1, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.Left, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B))), e.AffectedBounds.Left, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.Right - 2, e.AffectedBounds.Y, 2, e.AffectedBounds.Height)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.Right - 1, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.Left, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
+                e.Graphics.FillRectangle(iEdge, e.AffectedBounds.Left, e.AffectedBounds.Y, 1, e.AffectedBounds.Height)
             End If
+            iTint.Dispose()
+            iEdge.Dispose()
         End If
     End Sub
     Protected Overrides Sub OnRenderItemImage(ByVal e As ToolStripItemImageRenderEventArgs)

@@ -168,7 +168,7 @@ Public Class frmOptions
                 Case IO.DriveType.Unknown
                     CurrentType = cBarEntry.eEntryType.Unknown
                 Case IO.DriveType.Ram
-                    CurrentType = cBarEntry.eEntryType.Optical
+                    CurrentType = cBarEntry.eEntryType.HDD
             End Select
             If drv.IsReady Then
                 ' VolumeLabel is read only on a ready drive, since reading it otherwise throws. A
@@ -234,6 +234,15 @@ Public Class frmOptions
     Private Sub tsbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub frmOptions_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Entries and colour are changed on the live options, so a close without Save reads the
+        ' saved options back, and the bar takes its saved tint again.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then
+            Options.Load()
+            frmQuickAccess.SetTintingColor(getRGBFromHSV(Options.Data.TintHue, Options.Data.TintSaturation, Options.Data.TintValue))
+        End If
     End Sub
 
     Private Sub tsbAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAbout.Click
@@ -321,6 +330,7 @@ Public Class frmOptions
             Options.Data.TintSaturation = dlg.Saturation
             Options.Data.TintValue = dlg.Value
         End If
+        dlg.Dispose()
         'update display
         panColour.BackColor = getRGBFromHSV(Options.Data.TintHue, Options.Data.TintSaturation, Options.Data.TintValue)
         'update qa
@@ -328,7 +338,9 @@ Public Class frmOptions
     End Sub
 
     Private Sub panColour_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panColour.Paint
-        e.Graphics.FillRectangle(New SolidBrush(panColour.BackColor), e.ClipRectangle)
+        Using iBrush As New SolidBrush(panColour.BackColor)
+            e.Graphics.FillRectangle(iBrush, e.ClipRectangle)
+        End Using
     End Sub
 
     Private Sub rdbTop_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTop.CheckedChanged

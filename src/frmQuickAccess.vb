@@ -104,9 +104,10 @@ Public Class frmQuickAccess
         If WindowsAppBar IsNot Nothing Then
             If WindowsAppBar.IsBarRegistered Then
                 If m.Msg = WindowsAppBar.CallbackMessageID Then
-                    ' A state change from the appbar (for example, the taskbar's settings)
-                    ' re-applies autohide and rebuilds the items.
-                    If m.WParam.ToInt32 = 1 Then ' AppBarEvents.StateChange
+                    ' The shell's position notice (the taskbar or another appbar changed size,
+                    ' place or visibility) re-applies autohide, which docks the bar anew, and
+                    ' rebuilds the items.
+                    If m.WParam.ToInt32 = 1 Then ' ABN_POSCHANGED
                         UpdateAutohide()
                         ReloadAll()
                     End If
@@ -653,7 +654,8 @@ Public Class frmQuickAccess
                 Dim Version() As String = iUpdater.Split("#"c)
                 ' Built as Major.Minor.Build to match the form of the version the server sends.
                 Dim vString As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build
-                If Version(0) > vString Then
+                ' Compared part by part as numbers, so 1.10.0 is newer than 1.9.0.
+                If New System.Version(Version(0)) > New System.Version(vString) Then
                     'New Version available
                     Dim AddTaskDialogAsync As New DelShowNewVersionDialog(AddressOf ShowNewVersionDialog)
                     Me.Invoke(AddTaskDialogAsync, Version)

@@ -79,7 +79,7 @@ Public Class cAutohideAndMessagesTests
     End Sub
 
     <Fact>
-    Public Sub AnAppbarStateChangeRebuildsTheBar()
+    Public Sub AnAppbarPositionNoticeRebuildsTheBar()
         NewSettings(New cBarEntry("Docs", NewFolder(), True, False, cBarEntry.eEntryType.Folder))
         Dim iBar As frmQuickAccess = StartBar()
         Try

@@ -186,10 +186,13 @@ Public Class cOptionsDialogTests
             Dim iSaved As String = IO.File.ReadAllText(Options.Path)
             OnUi(Sub()
                      iDialog.rdbSpeedSlow.Checked = True
+                     iDialog.lstEntries.Items(0).Checked = False
                      iDialog.tsbCancel.PerformClick()
                  End Sub)
             Assert.True(WaitFor(Function() Not iDialog.Visible))
             Assert.Equal(iSaved, IO.File.ReadAllText(Options.Path))
+            ' The unchecked entry is not kept for a later save either.
+            Assert.True(Options.Data.Entries(0).IsUsed)
         Finally
             CloseAll(iDialog, iBar)
         End Try

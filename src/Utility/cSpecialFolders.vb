@@ -131,8 +131,8 @@ Public Class cSpecialFolders
 
     ''' <summary>
     ''' iPathGUID must be a GUID string such as one of the constants above. New Guid throws on a
-    ''' malformed string or on Nothing. On Windows with a major version of 5 or lower, an empty
-    ''' string is returned.
+    ''' malformed string or on Nothing. On Windows with a major version of 5 or lower, and for a
+    ''' folder the shell cannot resolve, an empty string is returned.
     ''' </summary>
     Public Shared Function GetSpecialPath(ByVal iPathGUID As String) As String
 
@@ -153,8 +153,8 @@ Public Class cSpecialFolders
             ' receives a pointer to a string that the shell allocates.
             Dim nResult As Integer = SHGetKnownFolderPath(rfid, dwFlags, hToken, pPath)
             ' The path is UTF-16, so it is read with PtrToStringUni and copied into a managed
-            ' string before the buffer is released.
-            retStr = System.Runtime.InteropServices.Marshal.PtrToStringUni(pPath)
+            ' string before the buffer is released. On an error there is no buffer to read.
+            If nResult = 0 Then retStr = System.Runtime.InteropServices.Marshal.PtrToStringUni(pPath)
             ' The caller owns the buffer and must free it with CoTaskMemFree, and only after the
             ' copy above. Freeing it first would leave PtrToStringUni reading released memory.
             CoTaskMemFree(pPath)
