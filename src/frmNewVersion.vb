@@ -7,7 +7,7 @@ Public Class frmNewVersion
     Public DownloadString As String
     Public VersionString As String
 
-    Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewVersion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         panMain.BackColor = Color.FromArgb(200, 0, 0, 0)
         lblAbout.BackColor = Color.FromArgb(0, 0, 0, 0)
         lblDownload.BackColor = Color.FromArgb(0, 0, 0, 0)
