@@ -124,7 +124,7 @@ Public Class frmQuickAccess
                     ' lParam is read as the common header first. The rest of the structure depends
                     ' on devicetype, so it is read as a volume only after the type check.
                     Dim iHDR As DEV_BROADCAST_HDR = m.GetLParam(GetType(DEV_BROADCAST_HDR))
-                    If iHDR.devicetype = 2 Then ' Volume Type 
+                    If iHDR.devicetype = DBT_DEVTYP_VOLUME Then
 
                         Dim iVolume As DEV_BROADCAST_VOLUME = m.GetLParam(GetType(DEV_BROADCAST_VOLUME))
                         Dim iPath As String = FirstDriveFromMask(iVolume.unitmask) & ":\"
@@ -191,11 +191,11 @@ Public Class frmQuickAccess
     Private Function FirstDriveFromMask(ByVal unitmask As ULong) As Char
         Dim i As Byte = 0
         While (i <= 25)
-            If (Not CBool((unitmask And CUInt(&H1))) = False) Then
+            If (unitmask And 1) <> 0 Then
                 Return ChrW(AscW("A") + i)
             End If
             unitmask = unitmask >> 1
-            i = CByte((i + 1))
+            i += 1
         End While
         Return ChrW(AscW("A") + i)
     End Function
@@ -573,7 +573,7 @@ Public Class frmQuickAccess
 
     Private Function CursorInside() As Boolean
         ' Bounds of a top-level form and Cursor.Position are both in screen coordinates.
-        Return If(Me.Bounds.Contains(System.Windows.Forms.Cursor.Position), True, False)
+        Return Me.Bounds.Contains(System.Windows.Forms.Cursor.Position)
     End Function
 
 #Region "Timer"
