@@ -46,7 +46,6 @@ Public Class cGlasToolStripRenderer
     Protected Overrides Sub OnRenderButtonBackground(ByVal e As ToolStripItemRenderEventArgs)
         MyBase.OnRenderButtonBackground(e)
         FallbackRenderer.DrawButtonBackground(e)
-        Dim tstrip As ToolStrip = e.ToolStrip
         ' The fill bar is drawn only for the button under the mouse pointer, so it shows on hover.
         Dim button As ToolStripItem = e.ToolStrip.GetItemAt(e.ToolStrip.PointToClient(Control.MousePosition))
         If Not button Is Nothing AndAlso button.Equals(e.Item) AndAlso TypeOf e.Item Is cSpecialToolStripButton Then
@@ -60,7 +59,7 @@ Public Class cGlasToolStripRenderer
                 ' makes x run upward from the bottom, so the same rectangles grow bottom to top.
                 ' The rotation is composed inside the item's own transform, which is kept.
                 Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                If tstrip.LayoutStyle <> ToolStripLayoutStyle.HorizontalStackWithOverflow Then
+                If e.ToolStrip.LayoutStyle <> ToolStripLayoutStyle.HorizontalStackWithOverflow Then
                     len = CInt(e.Item.Height * perc)
                     total = e.Item.Width
                     e.Graphics.TranslateTransform(0, e.Item.Height)
@@ -104,30 +103,30 @@ Public Class cGlasToolStripRenderer
         ' An empty caption draws nothing, not even the background plate.
         If e.Text = "" Then Exit Sub
         Dim myPath As GraphicsPath = New GraphicsPath
-        Dim th As StringFormat = New StringFormat(StringFormatFlags.NoWrap)
-        th.LineAlignment = StringAlignment.Center
-        th.Trimming = StringTrimming.EllipsisCharacter
+        Dim textFormat As StringFormat = New StringFormat(StringFormatFlags.NoWrap)
+        textFormat.LineAlignment = StringAlignment.Center
+        textFormat.Trimming = StringTrimming.EllipsisCharacter
         Dim rect As Rectangle
         If e.Item.Image IsNot Nothing And e.Item.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText Then
             If e.TextDirection = ToolStripTextDirection.Horizontal Then
                 ' Starts at x 28 to clear the image drawn from x 4 in OnRenderItemImage, and keeps
                 ' 10 pixels free on the right.
                 rect = New Rectangle(28, 0, e.Item.Width - 38, e.Item.Height)
-                th.Alignment = StringAlignment.Near
+                textFormat.Alignment = StringAlignment.Near
             Else
                 ' These coordinates are in the rotated frame set up below. The rectangle stops 40
                 ' pixels short of the top, where the image sits, and Far alignment pushes the text
                 ' against that end.
                 rect = New Rectangle(0, 0, e.Item.Height - 40, e.Item.Width)
-                th.Alignment = StringAlignment.Far
+                textFormat.Alignment = StringAlignment.Far
             End If
         Else
             rect = New Rectangle(0, 0, e.Item.Width, e.Item.Height)
-            th.Alignment = StringAlignment.Center
+            textFormat.Alignment = StringAlignment.Center
         End If
         ' The text becomes a path so it can be measured with GetBounds and filled through the
         ' rotation.
-        myPath.AddString(e.Item.Text, e.Item.Font.FontFamily, e.Item.Font.Style, e.Item.Font.Size, rect, th)
+        myPath.AddString(e.Item.Text, e.Item.Font.FontFamily, e.Item.Font.Style, e.Item.Font.Size, rect, textFormat)
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
 
         Dim bounds As RectangleF = myPath.GetBounds
@@ -144,7 +143,7 @@ Public Class cGlasToolStripRenderer
         e.Graphics.FillPath(Brushes.Black, myPath)
         e.Graphics.Restore(state)
         myPath.Dispose()
-        th.Dispose()
+        textFormat.Dispose()
     End Sub
 
     ''' <summary>
@@ -172,8 +171,8 @@ Public Class cGlasToolStripRenderer
         If UseTinting Then
             ' Tints the whole area with the back colour at alpha 100, then adds alpha-50 strips
             ' along the edges.
-            Dim iTint As New SolidBrush(Color.FromArgb(100, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B)))
-            Dim iEdge As New SolidBrush(Color.FromArgb(50, CInt(e.BackColor.R), CInt(e.BackColor.G), CInt(e.BackColor.B)))
+            Dim iTint As New SolidBrush(Color.FromArgb(100, e.BackColor.R, e.BackColor.G, e.BackColor.B))
+            Dim iEdge As New SolidBrush(Color.FromArgb(50, e.BackColor.R, e.BackColor.G, e.BackColor.B))
             e.Graphics.FillRectangle(iTint, e.AffectedBounds)
             ' Horizontal bars get strips at bottom and top, vertical bars at right and left.
             ' Overlapping strips darken the outermost row.
