@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Runtime.InteropServices
 
 ''' <summary>
-''' Jobs 5 to 7: auto-hide, and the window messages of a drive and of the appbar.
+''' Auto-hide, and the window messages of a drive and of the appbar.
 ''' </summary>
 Public Class cAutohideAndMessagesTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 1 to 4: the bar's start, the settings it loads, and a click on an entry.
+''' The bar's start, the settings it loads, and a click on an entry.
 ''' </summary>
 Public Class cBarTests
 

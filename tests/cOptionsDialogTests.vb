@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 8 to 12: the Options dialog opened from the bar's Q button, and what it opens.
+''' The Options dialog opened from the bar's Q button, and what it opens.
 ''' </summary>
 Public Class cOptionsDialogTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 13 and 14: the first start's question, and the update check against the stand-in server.
+''' The first start's question, and the update check against the stand-in server.
 ''' </summary>
 Public Class cUpdateTests
 
